@@ -37,6 +37,7 @@ Partial Class popupmessage
         Me.ForAllUsersToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AboutToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ShutMeDownToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.CheckForUpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InstallOleDBAccessDatabaseDriversToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GoToWwwappaseuToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ShutDownComputerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -64,7 +65,7 @@ Partial Class popupmessage
         '
         'ToolStripMenuItem1
         '
-        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DonateToolStripMenuItem, Me.AddProgramToolStripMenuItem, Me.ToolStripSeparator2, Me.ComboBox1, Me.RemoveToolStripMenuItem, Me.ToolStripSeparator3, Me.ForCurrentUserToolStripMenuItem, Me.ForAllUsersToolStripMenuItem, Me.AboutToolStripMenuItem, Me.ShutMeDownToolStripMenuItem, Me.InstallOleDBAccessDatabaseDriversToolStripMenuItem, Me.GoToWwwappaseuToolStripMenuItem})
+        Me.ToolStripMenuItem1.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DonateToolStripMenuItem, Me.AddProgramToolStripMenuItem, Me.ToolStripSeparator2, Me.ComboBox1, Me.RemoveToolStripMenuItem, Me.ToolStripSeparator3, Me.ForCurrentUserToolStripMenuItem, Me.ForAllUsersToolStripMenuItem, Me.AboutToolStripMenuItem, Me.ShutMeDownToolStripMenuItem, Me.CheckForUpdateToolStripMenuItem, Me.InstallOleDBAccessDatabaseDriversToolStripMenuItem, Me.GoToWwwappaseuToolStripMenuItem})
         Me.ToolStripMenuItem1.Image = CType(resources.GetObject("ToolStripMenuItem1.Image"), System.Drawing.Image)
         Me.ToolStripMenuItem1.ImageScaling = System.Windows.Forms.ToolStripItemImageScaling.None
         Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
@@ -155,6 +156,12 @@ Partial Class popupmessage
         Me.ShutMeDownToolStripMenuItem.Size = New System.Drawing.Size(418, 56)
         Me.ShutMeDownToolStripMenuItem.Text = "Shut me Down"
         Me.ShutMeDownToolStripMenuItem.ToolTipText = "Shut RightClick down"
+        '
+        'CheckForUpdateToolStripMenuItem
+        '
+        Me.CheckForUpdateToolStripMenuItem.Name = "CheckForUpdateToolStripMenuItem"
+        Me.CheckForUpdateToolStripMenuItem.Size = New System.Drawing.Size(418, 56)
+        Me.CheckForUpdateToolStripMenuItem.Text = "Check for update"
         '
         'InstallOleDBAccessDatabaseDriversToolStripMenuItem
         '
@@ -250,6 +257,7 @@ Partial Class popupmessage
     Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents AboutToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ShutMeDownToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CheckForUpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InstallOleDBAccessDatabaseDriversToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GoToWwwappaseuToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

@@ -127,8 +127,9 @@ Public Class popupmessage
                     If admrun = False Then
                         ' RemoveAt shifts every later item down one place, so repeating
                         ' RemoveAt(7) strips consecutive Settings entries starting at index 7
-                        ' (ForAllUsers, then About, ShutMeDown, InstallOleDB and GoTo). Reordering
-                        ' the dropdown in the designer changes which items these indices hit.
+                        ' (ForAllUsers, then About, ShutMeDown, CheckForUpdate, InstallOleDB and
+                        ' GoTo). Reordering the dropdown in the designer changes which items these
+                        ' indices hit.
                         Me.ToolStripMenuItem1.DropDownItems.RemoveAt(7)
                         Me.ToolStripMenuItem1.DropDownItems.RemoveAt(7)
                         Me.ToolStripMenuItem1.DropDownItems.RemoveAt(7)
@@ -204,10 +205,14 @@ Public Class popupmessage
             ContextMenuStrip1.Visible = True
         ElseIf e.Button = Windows.Forms.MouseButtons.Left Then
             ' Calls NotifyIcon's non-public ShowContextMenu so a left click opens the same menu as
-            ' a right click. GetMethod returns Nothing if that private member is absent, and
-            ' Invoke then throws.
+            ' a right click. Where that private member is absent (Mono), GetMethod returns Nothing
+            ' and the menu is opened at the cursor instead.
             Dim r As Reflection.MethodInfo = GetType(NotifyIcon).GetMethod("ShowContextMenu", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-            r.Invoke(NotifyIcon1, Nothing)
+            If r Is Nothing Then
+                ContextMenuStrip1.Show(MousePosition)
+            Else
+                r.Invoke(NotifyIcon1, Nothing)
+            End If
         Else
             ' Any other button (middle, X buttons) shows a balloon for 1500 ms. This handler also
             ' receives clicks on ContextMenuStrip1 itself.
@@ -293,7 +298,7 @@ Public Class popupmessage
             connecting.connstatuslbl.Text = "Could not save file"
         End Try
     End Sub
-    Private Sub CheckForUpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckForUpdateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckForUpdateToolStripMenuItem.Click
         NotifyIcon1.Visible = False
         connecting.Show()
         connecting.ProgressBar1.Value = 10
@@ -576,9 +581,9 @@ Public Class popupmessage
             If fileDialog.ShowDialog() = DialogResult.OK Then
 
                 filename = fileDialog.FileName
-                ' The display name defaults to the file name with its extension, e.g. "C:\Program
-                ' Files\App\app.exe" gives "app.exe".
-                showname = filename.Substring(filename.LastIndexOf("\") + 1)
+                ' The display name defaults to the file name with its extension, cut at the platform's
+                ' directory separator, e.g. "C:\Program Files\App\app.exe" gives "app.exe".
+                showname = filename.Substring(filename.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                 inputboxform._filepath.Text = filename
                 inputboxform.Showname.Text = showname.ToString
                 fileDialog.Dispose()
@@ -673,9 +678,9 @@ Public Class popupmessage
     Public Function CreateShortCutOnStartup(ByVal installShortCutLocation As String) As String
         Try
             Dim assembleylocation As String = System.Reflection.Assembly.GetExecutingAssembly().Location
-            ' Strips the file name to get the folder, e.g. "C:\Apps\RightClick.exe" gives
-            ' "C:\Apps".
-            assembleylocation = assembleylocation.Substring(0, assembleylocation.LastIndexOf("\"))
+            ' Strips the file name at the platform's directory separator to get the folder, e.g.
+            ' "C:\Apps\RightClick.exe" gives "C:\Apps".
+            assembleylocation = assembleylocation.Substring(0, assembleylocation.LastIndexOf(Path.DirectorySeparatorChar))
             AssemblyName = Reflection.Assembly.GetEntryAssembly().GetName().Name
 
             Dim shell As New IWshRuntimeLibrary.WshShell
