@@ -20,22 +20,21 @@ Public Class SettingsTests
             End Function))
     End Sub
 
+    ''' <summary>Clicks the item and returns the title of the browser form it shows.</summary>
+    Private Shared Function BrowserTitleAfter(ByVal item As Func(Of ToolStripMenuItem)) As String
+        Return Ui.Run(
+            Function()
+                item().PerformClick()
+                Dim title As String = If(Ui.Forms.browser.Visible, Ui.Forms.browser.Text, "")
+                Ui.Forms.browser.Close()
+                Return title
+            End Function)
+    End Function
+
     <Fact>
     Public Sub DonateAndTheWebsiteOpenTheBrowserFormAndTheDriverItemsOpenWithoutError()
-        Assert.Equal("www.paypal.com", Ui.Run(
-            Function()
-                Ui.Forms.popupmessage.DonateToolStripMenuItem.PerformClick()
-                Dim title As String = If(Ui.Forms.browser.Visible, Ui.Forms.browser.Text, "")
-                Ui.Forms.browser.Close()
-                Return title
-            End Function))
-        Assert.Equal("http://toolmaker.example", Ui.Run(
-            Function()
-                Ui.Forms.popupmessage.GoToWwwappaseuToolStripMenuItem.PerformClick()
-                Dim title As String = If(Ui.Forms.browser.Visible, Ui.Forms.browser.Text, "")
-                Ui.Forms.browser.Close()
-                Return title
-            End Function))
+        Assert.Equal("www.paypal.com", BrowserTitleAfter(Function() Ui.Forms.popupmessage.DonateToolStripMenuItem))
+        Assert.Equal("http://toolmaker.example", BrowserTitleAfter(Function() Ui.Forms.popupmessage.GoToWwwappaseuToolStripMenuItem))
         Ui.Run(
             Sub()
                 Ui.Forms.popupmessage.InstallOleDBAccessDatabaseDriversToolStripMenuItem.PerformClick()
