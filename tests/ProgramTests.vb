@@ -41,11 +41,7 @@ Public Class ProgramTests
         Assert.False(Ui.Run(Function() Ui.Forms.inputboxform.Visible))
 
         Ui.Run(Sub() item.PerformClick())
-        For i As Integer = 1 To 50
-            If File.Exists(program & ".ran") Then Exit For
-            Threading.Thread.Sleep(100)
-        Next
-        Assert.True(File.Exists(program & ".ran"))
+        Assert.True(Ui.WaitFor(Function() File.Exists(program & ".ran")))
     End Sub
 
     <Fact>

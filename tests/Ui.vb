@@ -103,14 +103,21 @@ Friend Module Ui
         Return names
     End Function
 
+    ''' <summary>Waits up to 5 s for a condition and returns whether it came true.</summary>
+    Public Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        For i As Integer = 1 To 50
+            If condition() Then Return True
+            Thread.Sleep(100)
+        Next
+        Return condition()
+    End Function
+
     ''' <summary>The lines the stand-ins in stubs/bin wrote, waiting up to 5 s for a count of them.</summary>
     Public Function StubLog(ByVal count As Integer) As String()
         Dim file As String = Environment.GetEnvironmentVariable("STUB_LOG")
-        For i As Integer = 1 To 50
-            If System.IO.File.Exists(file) AndAlso System.IO.File.ReadAllLines(file).Length >= count Then Exit For
-            Thread.Sleep(100)
-        Next
-        Return If(System.IO.File.Exists(file), System.IO.File.ReadAllLines(file), New String() {})
+        Dim lines As Func(Of String()) = Function() If(System.IO.File.Exists(file), System.IO.File.ReadAllLines(file), New String() {})
+        WaitFor(Function() lines().Length >= count)
+        Return lines()
     End Function
 
 End Module

@@ -13,16 +13,17 @@ Public Class UpdateTests
         File.WriteAllText(Path.Combine(files, "RightClick.msi"), "installer " & version)
         Dim port As Integer = New Uri(Environment.GetEnvironmentVariable("http_proxy")).Port
         Dim server As Process = Process.Start("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "UpdateServer.exe") & """ """ & www & """ " & port)
-        For i As Integer = 1 To 50
-            Try
-                Using client As New TcpClient("127.0.0.1", port), stream = client.GetStream()
-                    stream.Write(Text.Encoding.ASCII.GetBytes("GET / HTTP/1.0" & vbCrLf & vbCrLf), 0, 18)
-                End Using
-                Exit For
-            Catch ex As SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
+        Ui.WaitFor(
+            Function()
+                Try
+                    Using client As New TcpClient("127.0.0.1", port), stream = client.GetStream()
+                        stream.Write(Text.Encoding.ASCII.GetBytes("GET / HTTP/1.0" & vbCrLf & vbCrLf), 0, 18)
+                    End Using
+                    Return True
+                Catch ex As SocketException
+                    Return False
+                End Try
+            End Function)
         Return server
     End Function
 
