@@ -356,6 +356,7 @@ Public Class popupmessage
             Contents = sr.ReadToEnd()
             sr.Close()
         Catch ex As Exception
+            Contents = Nothing
             connecting.connstatuslbl.Text = "Could not find file" & ex.Message
         End Try
         Try

@@ -72,6 +72,16 @@ Public Class UpdateTests
 
     <Fact>
     Public Sub WithTheServerStoppedItSaysTheFileWasNotFound()
+        Dim server As Process = StartServer("9.0.0.0")
+        Try
+            Dim first As connecting = CheckForUpdate()
+            Assert.Equal("9.0.0.0", Ui.Run(Function() first.newlbl.Text))
+            Ui.Run(Sub() first.nobtn.PerformClick())
+        Finally
+            server.Kill()
+            server.WaitForExit()
+        End Try
+
         Dim form As connecting = CheckForUpdate()
         Assert.StartsWith("Could not find file", Ui.Run(Function() form.connstatuslbl.Text))
         Assert.False(Ui.Run(Function() form.Panel1.Visible))
