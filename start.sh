@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Builds and starts RightClick under Mono with the stand-ins from stubs/: the shutdown and explorer
-# stand-ins first on PATH, the update server stand-in behind http_proxy, and a Mono registry whose
-# "Common Startup" folder lies in this run's folder. Under xvfb-run where there is no display.
+# stand-ins first on PATH, the update server stand-in behind http_proxy (its certificate trusted in
+# this run's own config folder), and a Mono registry whose "Common Startup" folder lies in this run's
+# folder. Under xvfb-run where there is no display.
 set -e
 top=$(cd "$(dirname "$0")" && pwd)
 dotnet build "$top/src" -nologo -v q
@@ -9,6 +10,8 @@ dotnet build "$top/stubs/UpdateServer" -nologo -v q
 run=${RIGHTCLICK_RUN:-$(mktemp -d)}
 keys="$run/registry/LocalMachine/software/microsoft/windows/currentversion/explorer/shell folders"
 mkdir -p "$run/Common Startup" "$keys"
+export XDG_CONFIG_HOME="$run/config" UPDATE_CERT="$run/updates.example.pfx"
+"$top/stubs/UpdateServer/certificate.sh" "$run"
 printf '<values>\n<value name="Common Startup"\ntype="string">%s</value>\n</values>\n' "$run/Common Startup" > "$keys/values.xml"
 mono "$top/stubs/UpdateServer/bin/Debug/net48/UpdateServer.exe" > "$run/updateserver.log" &
 trap 'kill $!' EXIT

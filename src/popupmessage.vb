@@ -312,7 +312,7 @@ Public Class popupmessage
         End Try
         sfile = "version.txt"
         Dim myWebClient As New WebClient()
-        RemotePath = "http://updates.example/applications/"
+        RemotePath = "https://updates.example/applications/"
         RemoteUri = RemotePath & AssemblyName & "/" & sfile
         connecting.ProgressBar1.Value = 20
         Try

@@ -4,7 +4,7 @@ Imports System.Net.Sockets
 Public Class UpdateTests
 
     ''' <summary>Starts the update server stand-in at http_proxy's port, serving a version and an
-    ''' installer for RightClick, and returns it.</summary>
+    ''' installer for RightClick over https only, and returns it.</summary>
     Private Shared Function StartServer(ByVal version As String) As Process
         Dim www As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Dim files As String = Path.Combine(www, "applications", "RightClick")
