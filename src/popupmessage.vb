@@ -286,13 +286,14 @@ Public Class popupmessage
             saveto.DefaultExt = "msi"
             saveto.FileName = AssemblyName & ".msi"
             Dim alldone As DialogResult = saveto.ShowDialog()
+            If alldone <> DialogResult.OK Then Exit Sub
             ' Uses RemotePath and AssemblyName set by CheckForUpdateToolStripMenuItem_Click. Both
             ' are Nothing until that has run.
             myWebClient.DownloadFile(RemotePath & AssemblyName & "/" & AssemblyName & ".msi", saveto.FileName)
             connecting.connstatuslbl.ForeColor = Color.DarkGreen
             connecting.connstatuslbl.Font = New Font(connecting.connstatuslbl.Font, FontStyle.Bold)
             connecting.connstatuslbl.Text = "File downloaded"
-        Catch ex As HttpListenerException
+        Catch ex As WebException When ex.Status <> WebExceptionStatus.UnknownError
             connecting.connstatuslbl.Text = "An http errror occured"
         Catch ex As Exception
             connecting.connstatuslbl.Text = "Could not save file"
@@ -370,7 +371,7 @@ Public Class popupmessage
                 connecting.ProgressBar1.Value = 100
 
 
-                If OnlineVersion > Myversion Then
+                If New Version(OnlineVersion) > New Version(Myversion) Then
                     connecting.connstatuslbl.ForeColor = Color.LightGreen
                     connecting.Panel1.Visible = True
                     connecting.connstatuslbl.Text = "New version avaible"

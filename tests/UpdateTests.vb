@@ -44,6 +44,11 @@ Public Class UpdateTests
             Assert.Equal({"New version avaible", "1.0.0.0", "9.0.0.0"}, Ui.Run(Function() {form.connstatuslbl.Text, form.oldlbl.Text, form.newlbl.Text}))
             Assert.True(Ui.Run(Function() form.Panel1.Visible))
 
+            ' Cancel in the save dialog downloads nothing.
+            Ui.Run(Sub() form.yesbtn.PerformClick())
+            Assert.Equal("New version avaible", Ui.Run(Function() form.connstatuslbl.Text))
+            Assert.False(File.Exists("RightClick.msi"))
+
             Dim saveTo As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".msi")
             Ui.Answers.Enqueue(saveTo)
             Ui.Run(Sub() form.yesbtn.PerformClick())
@@ -59,7 +64,8 @@ Public Class UpdateTests
 
     <Fact>
     Public Sub AVersionNotAboveOursOffersNoUpdate()
-        Dim server As Process = StartServer("1.0.0.0")
+        ' As a text editor saves it, with a line end.
+        Dim server As Process = StartServer("1.0.0.0" & vbLf)
         Try
             Dim form As connecting = CheckForUpdate()
             Assert.Equal({"No update avaible", "Try later", "Close"}, Ui.Run(Function() {form.connstatuslbl.Text, form.dllbl.Text, form.nobtn.Text}))
