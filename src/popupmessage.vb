@@ -506,8 +506,7 @@ Public Class popupmessage
         While dr.Read = True
 
 
-            ' Rows whose ShowName is already shown are skipped. Hidden items are still in Items,
-            ' so a removed program is not re-added here.
+            ' Rows whose ShowName is already on the menu are skipped.
             If array.Contains(dr("ShowName").ToString) = False Then
 
 
@@ -625,15 +624,15 @@ Public Class popupmessage
                     Dim dr As IDataReader = cmd.ExecuteReader
                     conn.Close()
                     Dim menuitem As New ToolStripMenuItem
-                    For Each menuitem In Me.ContextMenuStrip1.Items
+                    For Each menuitem In New ArrayList(Me.ContextMenuStrip1.Items)
                         If (menuitem.ToString) = ComboBox1.SelectedItem.ToString Then
-                            ' The item is hidden, not removed, so it stays in Items and loadtomenu
-                            ' will not add it again.
-                            menuitem.Visible = False
+                            ' The item leaves the menu, so the same name can be added again.
+                            ContextMenuStrip1.Items.Remove(menuitem)
                         Else
 
                         End If
                     Next
+                    ComboBox1.Items.Remove(removeprogram)
                     ContextMenuStrip1.Visible = True
                     loadtomenu()
                 End If

@@ -70,6 +70,11 @@ Public Class ProgramTests
         Assert.Contains("Second", Ui.StoredNames())
         Assert.Null(MenuItem("First"))
         Assert.NotNull(MenuItem("Second"))
+        Assert.DoesNotContain("First", Ui.Run(Function() Ui.Forms.popupmessage.ComboBox1.Items.Cast(Of String).ToList()))
+
+        ' A removed name can be added again.
+        AddProgram(MakeProgram("first.exe"), "First")
+        Assert.NotNull(MenuItem("First"))
     End Sub
 
     <Fact>
