@@ -5,7 +5,7 @@ Public Class oledberrorform
             Dim browse As New WebBrowser
             ' Loading the form starts the driver download in a browser control never added to the
             ' form.
-            browse.Navigate("http://files.example/download/AceDBDrivers.msi")
+            browse.Navigate("https://files.example/download/AceDBDrivers.msi")
         Catch ex As System.Net.HttpListenerException
             connecting.connstatuslbl.Text = "An http errror occured"
         Catch ex As Exception

@@ -710,7 +710,7 @@ Public Class popupmessage
     Private Sub InstallOleDBAccessDatabaseDriversToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InstallOleDBAccessDatabaseDriversToolStripMenuItem.Click
         Try
             Dim browser As New WebBrowser()
-            browser.Navigate("http://dc223.4shared.com/download/-fzmzX1p/AceDBDrivers.msi")
+            browser.Navigate("https://dc223.4shared.com/download/-fzmzX1p/AceDBDrivers.msi")
         Catch ex As HttpListenerException
             connecting.connstatuslbl.Text = "An http errror occured"
         Catch ex As Exception
