@@ -18,7 +18,7 @@ Public Class AddOnTop
     ''' Handles every mouse button on the tray icon, so a left click also opens the context menu,
     ''' not only a right click.
     ''' </summary>
-    Private Sub NotifyIcon1_MouseClick(sender As Object, e As MouseEventArgs) Handles NotifyIcon1.MouseClick, ContextMenuStrip1.MouseClick
+    Private Sub NotifyIcon1_MouseClick(sender As Object, e As MouseEventArgs) Handles NotifyIcon1.MouseClick
         Dim methodinfo As Reflection.MethodInfo
         'Is a private method in .NET. So gets the method by request.
         methodinfo = GetType(NotifyIcon).GetMethod("ShowContextMenu", Reflection.BindingFlags.Instance + Reflection.BindingFlags.NonPublic)

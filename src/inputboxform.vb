@@ -51,7 +51,7 @@ Public Class inputboxform
         Catch ex As Exception
             MsgBox(ex.Message)
         Finally
-
+            If dbConn IsNot Nothing Then dbConn.Close()
         End Try
     End Sub
 

@@ -29,7 +29,7 @@ Public Class popupmessage
     Const MF_DISABLED As Integer = &H2
 
     Private Declare Function IsUserAnAdmin Lib "shell32" () As Boolean
-    Private Declare Function RemoveMenu Lib "user32" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Long) As IntPtr
+    Private Declare Function RemoveMenu Lib "user32" (ByVal hMenu As IntPtr, ByVal nPosition As Integer, ByVal wFlags As Integer) As IntPtr
     Private Declare Function GetSystemMenu Lib "user32" (ByVal hWnd As IntPtr, ByVal bRevert As Boolean) As IntPtr
     Private Declare Function GetMenuItemCount Lib "user32" (ByVal hMenu As IntPtr) As Integer
     Private Declare Function DrawMenuBar Lib "user32" (ByVal hwnd As IntPtr) As Boolean
@@ -107,6 +107,7 @@ Public Class popupmessage
 
                     End If
                 End While
+                conn.Close()
                 ' This line is reached only if the whole query succeeded. The flag decides below
                 ' whether the Settings item at index 11 is removed.
                 oledbinstalled = True
@@ -198,7 +199,7 @@ Public Class popupmessage
         RemoveMenu(hMenu, Item_Count - 2, MF_BYPOSITION Or MF_DISABLED)
         DrawMenuBar(hwnd)
     End Sub
-    Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick, ContextMenuStrip1.MouseClick
+    Private Sub NotifyIcon1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NotifyIcon1.MouseClick
 
 
         If e.Button = Windows.Forms.MouseButtons.Right Then
@@ -214,8 +215,8 @@ Public Class popupmessage
                 r.Invoke(NotifyIcon1, Nothing)
             End If
         Else
-            ' Any other button (middle, X buttons) shows a balloon for 1500 ms. This handler also
-            ' receives clicks on ContextMenuStrip1 itself.
+            ' Any other button (middle, X buttons) shows a balloon for 1500 ms. Clicks inside the
+            ' open menu don't reach this handler, so they don't open the menu again.
             NotifyIcon1.BalloonTipTitle = "Toolmaker RightClick"
             NotifyIcon1.BalloonTipText = "RightClick."
             NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
