@@ -55,8 +55,8 @@ Public Class popupmessage
         If procs.Length > 1 Then
 
         Else
-            Dim admrun = canevelate.CanElevateToAdmin()
-            Dim isadm = canevelate.IsRunningAsAdmin()
+            Dim admrun = canelevate.CanElevateToAdmin()
+            Dim isadm = canelevate.IsRunningAsAdmin()
 
             Try
                 HomePath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Personal)
@@ -122,7 +122,7 @@ Public Class popupmessage
                 End If
             End Try
             Try
-                ' Major version 6 and above covers Vista and later, where the canevelate checks
+                ' Major version 6 and above covers Vista and later, where the canelevate checks
                 ' decide. Version 5 and below is handled by IsUserAnAdmin further down.
                 If System.Environment.OSVersion.Version.Major > 5 Then
                     If admrun = False Then

@@ -1,6 +1,6 @@
 Imports System.Security.Principal
 
-Public Class canevelate
+Public Class canelevate
 
     ''' <summary>
     ''' True when the current user's identity is in the built-in Administrators role.
