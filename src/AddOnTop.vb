@@ -1,7 +1,7 @@
 Public Class AddOnTop
 
     Private Sub AddOnTop_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim desktopwitdh As Integer = Screen.PrimaryScreen.Bounds.Width
+        Dim desktopwidth As Integer = Screen.PrimaryScreen.Bounds.Width
         Dim desktopheight As Integer = Screen.PrimaryScreen.Bounds.Height
         Me.Size = New Size(40, 90)
         ' With a height of 90 placed 40 pixels above the bottom, only the top 40 pixels sit on the

@@ -679,10 +679,10 @@ Public Class popupmessage
     ''' </summary>
     Public Function CreateShortCutOnStartup(ByVal installShortCutLocation As String) As String
         Try
-            Dim assembleylocation As String = System.Reflection.Assembly.GetExecutingAssembly().Location
+            Dim assemblylocation As String = System.Reflection.Assembly.GetExecutingAssembly().Location
             ' Strips the file name at the platform's directory separator to get the folder, e.g.
             ' "C:\Apps\RightClick.exe" gives "C:\Apps".
-            assembleylocation = assembleylocation.Substring(0, assembleylocation.LastIndexOf(Path.DirectorySeparatorChar))
+            assemblylocation = assemblylocation.Substring(0, assemblylocation.LastIndexOf(Path.DirectorySeparatorChar))
             AssemblyName = Reflection.Assembly.GetEntryAssembly().GetName().Name
 
             Dim shell As New IWshRuntimeLibrary.WshShell
@@ -692,7 +692,7 @@ Public Class popupmessage
 
             link.TargetPath = System.Reflection.Assembly.GetExecutingAssembly().Location
             link.Description = AssemblyName
-            link.WorkingDirectory = assembleylocation
+            link.WorkingDirectory = assemblylocation
             link.Save()
             MsgBox("Successfully added " & AssemblyName & " in " & installShortCutLocation)
             Return True
