@@ -566,7 +566,7 @@ Public Class popupmessage
 
 
     End Sub
-    Private Sub AddnewprogramToolStripMenuItem(sender As Object, e As EventArgs) Handles AddProgramToolStripMenuItem.Click
+    Private Sub AddProgramToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AddProgramToolStripMenuItem.Click
         Try
             ContextMenuStrip1.Visible = False
             Dim showname As String = Nothing
@@ -596,7 +596,7 @@ Public Class popupmessage
         End Try
 
     End Sub
-    Private Sub RemoveProgramToolStrip(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
+    Private Sub RemoveToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RemoveToolStripMenuItem.Click
 
 
         Try
@@ -646,7 +646,7 @@ Public Class popupmessage
         End Try
 
     End Sub
-    Private Sub AddAllusersTool(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForAllUsersToolStripMenuItem.Click
+    Private Sub ForAllUsersToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ForAllUsersToolStripMenuItem.Click
         Try
             Dim regKey As Microsoft.Win32.RegistryKey
             regKey = Registry.LocalMachine
