@@ -13,16 +13,16 @@ Public Class inputboxform
     End Sub
 
     Private Sub _save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Enter, _save.Click
-        Dim strExcelConn As String
+        Dim ConnString As String
         Dim dbConn
         Dim rs As IDataReader
         Dim oCmd As System.Data.IDbCommand
         Try
             Me.HomePath = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
             ' Open throws here when the ACE 12.0 provider is missing; the catch shows the message.
-            strExcelConn = "provider=Microsoft.ACE.OLEDB.12.0; " & "data source=" & HomePath & "\RightClickItems.accdb;"
+            ConnString = "provider=Microsoft.ACE.OLEDB.12.0; " & "data source=" & HomePath & "\RightClickItems.accdb;"
             dbConn = Nothing
-            dbConn = New System.Data.OleDb.OleDbConnection(strExcelConn)
+            dbConn = New System.Data.OleDb.OleDbConnection(ConnString)
 
             If dbConn.State = ConnectionState.Open Then
                 dbConn.Close()

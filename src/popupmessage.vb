@@ -319,35 +319,35 @@ Public Class popupmessage
         connecting.ProgressBar1.Value = 20
         Try
             Dim HostDname As String = Dns.GetHostName()
-            Dim ftphost As String = Nothing
+            Dim ftpfile As String = Nothing
             Try
                 ' Builds "<host> <time>.txt" with colons replaced, since ':' is not allowed in
                 ' file names; e.g. PC1 at 14:05:09 gives "PC1 14-05-09.txt".
-                ftphost = HostDname
-                ftphost = ftphost & " " & TimeString
-                ftphost = ftphost.Replace(":", "-")
-                ftphost = ftphost & ".txt"
+                ftpfile = HostDname
+                ftpfile = ftpfile & " " & TimeString
+                ftpfile = ftpfile.Replace(":", "-")
+                ftpfile = ftpfile & ".txt"
             Catch ex As Exception
 
             End Try
 
             ' Any failure of this upload is ignored so the version check below still runs.
             connecting.ProgressBar1.Value = 30
-            Dim strFtpServer As String = "ftp://ftp.example/public_html/applications/" & AssemblyName & "/" & ftphost & ""
-            Dim strFolderName As String = Date.Now & ".txt"
+            Dim strFtpServer As String = "ftp://ftp.example/public_html/applications/" & AssemblyName & "/" & ftpfile & ""
+            Dim strFileName As String = Date.Now & ".txt"
             Dim strInputText As String = Date.Now
 
 
             Dim buffer As Byte() = System.Text.Encoding.ASCII.GetBytes(strInputText)
 
-            Dim myWebClientss As New WebClient()
-            myWebClientss.Credentials = New Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
-            Dim myStream As Stream = myWebClientss.OpenWrite(strFtpServer)
+            Dim ftpWebClient As New WebClient()
+            ftpWebClient.Credentials = New Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
+            Dim myStream As Stream = ftpWebClient.OpenWrite(strFtpServer)
             myStream.Write(buffer, 0, buffer.Length)
 
 
             myStream.Close()
-            myWebClientss.Dispose()
+            ftpWebClient.Dispose()
             connecting.ProgressBar1.Value = 50
         Catch ex As Exception
 
