@@ -231,9 +231,9 @@ Public Class popupmessage
             System.Diagnostics.Process.Start("shutdown", "-s -t 10 -f")
             Dim a As Integer
             a = MsgBox("Shutdown in 10 seconds" & vbNewLine & vbNewLine & "Press ok to abort", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Abort shutdown?")
-            ' With OkOnly the box can only return 1 (OK), so dismissing it within the 10 seconds
+            ' With OkOnly the box can only return OK, so dismissing it within the 10 seconds
             ' always sends "shutdown -a". Leaving it open lets the shutdown go ahead.
-            If a = 1 Then
+            If a = MsgBoxResult.Ok Then
                 System.Diagnostics.Process.Start("shutdown", "-a")
             End If
         Catch ex As Exception
@@ -248,7 +248,7 @@ Public Class popupmessage
             System.Diagnostics.Process.Start("shutdown", "-r -t 10 -f")
             Dim b As Integer
             b = MsgBox("Restarting in 10 seconds" & vbNewLine & vbNewLine & "Press ok to abort", MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, "Abort restart?")
-            If b = 1 Then
+            If b = MsgBoxResult.Ok Then
                 System.Diagnostics.Process.Start("shutdown", "-a")
             End If
         Catch ex As Exception
@@ -271,8 +271,7 @@ Public Class popupmessage
         Dim x As Integer
 
         x = MsgBox("Are you sure you want to close RightClick?", MsgBoxStyle.Question + MsgBoxStyle.YesNo + MsgBoxStyle.Critical, "Close RightClick")
-        ' 6 is the value MsgBox returns for Yes.
-        If x = 6 Then
+        If x = MsgBoxResult.Yes Then
             Me.Close()
         Else
             NotifyIcon1.Visible = True
