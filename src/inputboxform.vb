@@ -35,10 +35,10 @@ Public Class inputboxform
             ' ShowName.
             oCmd.CommandText = "Insert into menuitems (path,ShowName) Values(?,?)"
             Dim pathParam As IDbDataParameter = oCmd.CreateParameter()
-            pathParam.Value = _filepath.Text.ToString
+            pathParam.Value = _filepath.Text
             oCmd.Parameters.Add(pathParam)
             Dim nameParam As IDbDataParameter = oCmd.CreateParameter()
-            nameParam.Value = Showname.Text.ToString
+            nameParam.Value = Showname.Text
             oCmd.Parameters.Add(nameParam)
             rs = oCmd.ExecuteReader
 

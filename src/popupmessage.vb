@@ -44,9 +44,6 @@ Public Class popupmessage
     Dim OnlineVersion As String = Nothing
 
     Private Sub popupmessage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim BooleanValue As Boolean
-        BooleanValue = True
-
         Dim pname As String = System.Diagnostics.Process.GetCurrentProcess.MainModule.ModuleName
         Dim procname As String = System.IO.Path.GetFileNameWithoutExtension(pname)
         Dim procs As Process() = Process.GetProcessesByName(procname)
@@ -177,7 +174,7 @@ Public Class popupmessage
             connstat = connstatus.CheckForInternetConnection()
             If connstat = False Then
 
-            ElseIf connstat = BooleanValue Then
+            ElseIf connstat = True Then
                 WebBrowser1.ScriptErrorsSuppressed = True
                 WebBrowser1.Navigate("toolmaker.example")
                 WebBrowser1.Focus()
@@ -332,7 +329,7 @@ Public Class popupmessage
 
             ' Any failure of this upload is ignored so the version check below still runs.
             connecting.ProgressBar1.Value = 30
-            Dim strFtpServer As String = "ftp://ftp.example/public_html/applications/" & AssemblyName & "/" & ftpfile & ""
+            Dim strFtpServer As String = "ftp://ftp.example/public_html/applications/" & AssemblyName & "/" & ftpfile
             Dim strFileName As String = Date.Now & ".txt"
             Dim strInputText As String = Date.Now
 
@@ -410,7 +407,7 @@ Public Class popupmessage
         ' The file holds entries of the form "path,name|", e.g. "C:\Apps\a.exe,App A|". Splitting
         ' on "|" leaves an empty last element.
         For Each _varinfilestring As String In Contents.Split("|")
-            array.Add(_varinfilestring.ToString)
+            array.Add(_varinfilestring)
         Next
 
 
@@ -418,7 +415,7 @@ Public Class popupmessage
         For Each menuitem In Me.ContextMenuStrip1.Items
             defaultarray.Add(menuitem.ToString)
         Next
-        If Contents.ToString <> "" Then
+        If Contents <> "" Then
             ContextMenuStrip1.Items.Add(New ToolStripSeparator)
         End If
 
@@ -542,7 +539,7 @@ Public Class popupmessage
             ' Contents must already hold the text of a loaded items file. Matching is by the name
             ' after the last comma.
             For Each filestring As String In Contents.Split("|")
-                contentsarray.Add(filestring.ToString)
+                contentsarray.Add(filestring)
             Next
             Dim menuitem As New ToolStripMenuItem
             For Each menuitem In Me.ContextMenuStrip1.Items
@@ -586,7 +583,7 @@ Public Class popupmessage
                 ' directory separator, e.g. "C:\Program Files\App\app.exe" gives "app.exe".
                 showname = filename.Substring(filename.LastIndexOf(Path.DirectorySeparatorChar) + 1)
                 inputboxform._filepath.Text = filename
-                inputboxform.Showname.Text = showname.ToString
+                inputboxform.Showname.Text = showname
                 fileDialog.Dispose()
                 inputboxform.Show()
             End If
