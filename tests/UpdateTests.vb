@@ -20,7 +20,7 @@ Public Class UpdateTests
                         stream.Write(Text.Encoding.ASCII.GetBytes("GET / HTTP/1.0" & vbCrLf & vbCrLf), 0, 18)
                     End Using
                     Return True
-                Catch ex As SocketException
+                Catch ex As Exception When TypeOf ex Is SocketException OrElse TypeOf ex Is IOException
                     Return False
                 End Try
             End Function)
@@ -59,6 +59,7 @@ Public Class UpdateTests
             Assert.True(Ui.Run(Function() form.IsDisposed))
         Finally
             server.Kill()
+            server.WaitForExit()
         End Try
     End Sub
 
@@ -73,6 +74,7 @@ Public Class UpdateTests
             Ui.Run(Sub() form.nobtn.PerformClick())
         Finally
             server.Kill()
+            server.WaitForExit()
         End Try
     End Sub
 
